@@ -34,11 +34,12 @@ Public Class DPTests
     Public Sub ConvertPutsTheShortPathInDosPathAndOnTheClipboard()
         Dim root = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
         Try
-            Directory.CreateDirectory(Path.Combine(root, "dp x", "Long Folder Name"))
-            File.WriteAllText(Path.Combine(root, "dp x", "Long Folder Name", "another long file.txt"), "")
+            Dim longFile = Path.Combine(root, "dp x", "Long Folder Name", "another long file.txt")
+            Directory.CreateDirectory(Path.GetDirectoryName(longFile))
+            File.WriteAllText(longFile, "")
             Using dp As New DP
                 dp.Show()
-                dp.tWinPath.Text = Path.Combine(root, "dp x", "Long Folder Name", "another long file.txt")
+                dp.tWinPath.Text = longFile
                 dp.bConvert.PerformClick()
                 Assert.Equal(root & "/DPX~1/LONGFO~1/ANOTHE~1.TXT", dp.tDosPath.Text)
                 Assert.Equal(dp.tDosPath.Text, Clipboard.GetText())
