@@ -15,7 +15,7 @@ Public Class DP
         Application.Run(New DP)
     End Sub
 
-    Private Declare Function GetShortPathName Lib "kernel32" Alias "GetShortPathNameA" (ByVal lpszLongPath As String, ByVal lpszShortPath As String, ByVal cchBuffer As Integer) As Integer
+    Private Declare Function GetShortPathName Lib "kernel32" Alias "GetShortPathNameA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpszLongPath As String, ByVal lpszShortPath As String, ByVal cchBuffer As Integer) As Integer
 
     Private Function GetDosPath(ByVal LongPath As String) As String
         Dim lenLongPath As Integer
@@ -30,6 +30,12 @@ Public Class DP
         ShortPath = New String(Chr(0), lenLongPath)
 
         RetVal = GetShortPathName(LongPath, ShortPath, lenLongPath)
+
+        ' A short form longer than the buffer is not written; RetVal is then the size it needs.
+        If RetVal > lenLongPath Then
+            ShortPath = New String(Chr(0), RetVal)
+            RetVal = GetShortPathName(LongPath, ShortPath, RetVal)
+        End If
 
         GetDosPath = StripPath(ShortPath)
     End Function
@@ -52,8 +58,7 @@ Public Class DP
         With fbDir
             .ShowNewFolderButton = False
             .RootFolder = Environment.SpecialFolder.Desktop
-            .ShowDialog()
-            Me.tWinPath.Text = .SelectedPath
+            If .ShowDialog() = DialogResult.OK Then Me.tWinPath.Text = .SelectedPath
         End With
     End Sub
 

@@ -30,18 +30,22 @@ Public Class DPTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub ConvertPutsTheShortPathInDosPathAndOnTheClipboard()
+    ' The second short form is longer than the path typed, so GetDosPath must ask again with a bigger
+    ' buffer; and that path takes more bytes than characters under the ANSI call.
+    <Theory>
+    <InlineData("dp x/Long Folder Name/another long file.txt", "/DPX~1/LONGFO~1/ANOTHE~1.TXT")>
+    <InlineData("中文", "/__~1")>
+    Public Sub ConvertPutsTheShortPathInDosPathAndOnTheClipboard(longName As String, shortName As String)
         Dim root = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
         Try
-            Dim longFile = Path.Combine(root, "dp x", "Long Folder Name", "another long file.txt")
+            Dim longFile = Path.Combine(root, longName)
             Directory.CreateDirectory(Path.GetDirectoryName(longFile))
             File.WriteAllText(longFile, "")
             Using dp As New DP
                 dp.Show()
                 dp.tWinPath.Text = longFile
                 dp.bConvert.PerformClick()
-                Assert.Equal(root & "/DPX~1/LONGFO~1/ANOTHE~1.TXT", dp.tDosPath.Text)
+                Assert.Equal(root & shortName, dp.tDosPath.Text)
                 Assert.Equal(dp.tDosPath.Text, Clipboard.GetText())
             End Using
         Finally
