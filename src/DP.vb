@@ -34,7 +34,7 @@ Public Class DP
         ' A short form longer than the buffer is not written; RetVal is then the size it needs.
         If RetVal > lenLongPath Then
             ShortPath = New String(Chr(0), RetVal)
-            RetVal = GetShortPathName(LongPath, ShortPath, RetVal)
+            GetShortPathName(LongPath, ShortPath, RetVal)
         End If
 
         GetDosPath = StripPath(ShortPath)
